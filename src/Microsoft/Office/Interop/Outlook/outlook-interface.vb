@@ -1,0 +1,33 @@
+Imports System.Runtime.InteropServices
+Imports System.Runtime.InteropServices.Marshal
+
+
+Namespace Microsoft.Office.Interop.Outlook
+
+    ''' <summary>
+    ''' The GUID and DispId values must match Outlook's MAPIFolder interface for COM calls to reach
+    ''' the right members.
+    ''' </summary>
+    <ComImportAttribute()>
+    <GuidAttribute("00063006-0000-0000-C000-000000000046")>
+    Public Interface MAPIFolder
+
+        <DispId(61470)>
+        ReadOnly Property EntryID As String
+
+
+        <DispId(8451)>
+        ReadOnly Property Folders As Outlook.Folders
+
+        <DispId(12289)>
+        Property Name As String
+
+    End Interface
+
+    Public Enum OlInspectorClose
+        olSave = 0
+        olDiscard = 1
+        olPromptForSave = 2
+    End Enum
+
+End Namespace
