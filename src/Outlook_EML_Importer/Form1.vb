@@ -51,7 +51,7 @@ Public Class Form1
                 If vbYes = MsgBox("Sie nutzen zur Zeit die Testversion mit max. 10 möglichen Import-Dateien. Möchten Sie eine kostenpflichtige Lizenz erwerben?", vbYesNo) Then
                     Form2.TextBoxID.Text = objBIOS.serialnumber
                     Form2.TextBoxEmail.Focus()
-                    Me.Hide()
+                    Me.BeginInvoke(New MethodInvoker(AddressOf Me.Hide)) 'after Load, which would show the form again
                     Form2.Show()
                     Form2.TextBoxEmail.Focus()
                 End If
