@@ -7,6 +7,7 @@ Namespace System.Diagnostics
             If fileName.EndsWith(".eml", StringComparison.OrdinalIgnoreCase) AndAlso File.Exists(fileName) Then
                 Global.Microsoft.Office.Interop.Outlook.Application.Geöffnet = New Global.Microsoft.Office.Interop.Outlook.Inspector(New Global.Microsoft.Office.Interop.Outlook.MailItem(File.ReadAllBytes(fileName)))
             Else
+                ' Started through the framework's own Process, which this type hides from the project's code.
                 Dim Aufruf = New ProcessStartInfo("xdg-open", """" & fileName & """") With {.UseShellExecute = False}
                 GetType(ProcessStartInfo).Assembly.GetType("System.Diagnostics.Process").GetMethod("Start", {GetType(ProcessStartInfo)}).Invoke(Nothing, {Aufruf})
             End If
