@@ -5,7 +5,9 @@ Namespace System.Diagnostics
     Friend Class Process
         Public Shared Sub Start(fileName As String)
             If fileName.EndsWith(".eml", StringComparison.OrdinalIgnoreCase) AndAlso File.Exists(fileName) Then
-                Global.Microsoft.Office.Interop.Outlook.Application.Geöffnet = New Global.Microsoft.Office.Interop.Outlook.Inspector(New Global.Microsoft.Office.Interop.Outlook.MailItem(File.ReadAllBytes(fileName)))
+                ' The shell returns at once; the mail window opens a moment later, as Outlook's does.
+                Dim Fenster = New Global.Microsoft.Office.Interop.Outlook.Inspector(New Global.Microsoft.Office.Interop.Outlook.MailItem(File.ReadAllBytes(fileName)))
+                Threading.Tasks.Task.Delay(200).ContinueWith(Sub(t) Global.Microsoft.Office.Interop.Outlook.Application.Geöffnet = Fenster)
             Else
                 ' Started through the framework's own Process, which this type hides from the project's code.
                 Dim Aufruf = New ProcessStartInfo("xdg-open", """" & fileName & """") With {.UseShellExecute = False}

@@ -34,7 +34,7 @@ Public Class Form1Tests
         Bediener = New Bediener(DialogResult.OK)
         Fenster.ButtonQuellverzeichnisWählen.PerformClick()
         Fenster.Unterverzeichnisliste.SelectedItem = Path.Combine(Quelle, "Posteingang")
-        Fenster.TextBoxPausenzeit.Text = "50"
+        Fenster.TextBoxPausenzeit.Text = "200"
         Bediener = New Bediener(Schritte)
     End Sub
 
@@ -117,6 +117,7 @@ Public Class Form1Tests
         MitDateien(3)
         Fenster.Dateiliste.SelectedIndex = 1
         Bediener.Auslösen(Fenster.Dateiliste, "OnMouseDoubleClick", New MouseEventArgs(MouseButtons.Left, 2, 5, 5, 0))
+        Threading.Thread.Sleep(400)
         Dim Geöffnet = New Outlook.Application().ActiveInspector()
         Geöffnet.CurrentItem.Copy().Move(New Outlook.Application().Session.Folders.Item("Zweites"))
         Geöffnet.Close(Outlook.OlInspectorClose.olDiscard)
@@ -147,6 +148,18 @@ Public Class Form1Tests
         Assert.Equal("3 / 3", Fenster.LabelDateiZähler.Text)
         Assert.True(Fenster.ButtonImport.Enabled AndAlso Fenster.Dateiliste.Enabled AndAlso Not Fenster.ButtonAbbrechen.Visible)
         Assert.Equal({"Achtung", "Bitte denken"}, Bediener.Meldungen.Select(Function(m) m.Substring(0, If(m.StartsWith("A"), 7, 12))))
+
+        ' A file that cannot be moved stops the import with a message; the last index names the last file imported.
+        Dim Löschen As Func(Of Boolean) = Function()
+                          If Not Fenster.ButtonAbbrechen.Visible Then Return False
+                          Directory.Delete(Path.Combine(Speicher, "Archiv", "Posteingang"), True)
+                          Return True
+                      End Function
+        Fenster.Dateiliste.SelectedIndex = 0
+        Bediener = New Bediener(DialogResult.Yes, Löschen)
+        Fenster.ButtonImport.PerformClick()
+        Assert.Equal("1", Fenster.LabelLastImportIndex.Text)
+        Assert.StartsWith("Import abgebrochen: ", Bediener.Meldungen(1))
     End Sub
 
     <Fact>
@@ -210,7 +223,7 @@ Public Class Form1Tests
     <Fact>
     Public Sub Pausenzeit_außerhalb_50_bis_5000_sperrt_den_Import()
         Fenster = Bediener.Starten(DialogResult.No)
-        For Each Wert In {"49", "5001"}
+        For Each Wert In {"49", "5001", ""}
             Bediener = New Bediener()
             Fenster.TextBoxPausenzeit.Focus()
             Fenster.TextBoxPausenzeit.Text = Wert

@@ -90,7 +90,7 @@ Public Class Form1
 
 
         For i As Integer = 1 To x
-            If Dateien(i - 1).ToString.EndsWith(".eml") Then
+            If Dateien(i - 1).ToString.EndsWith(".eml", StringComparison.OrdinalIgnoreCase) Then
                 Dateiliste.Items.Add(Dateien(i - 1).ToString)
             End If
             LabelDateiZähler.Text = Dateiliste.Items.Count 'dateizähler
@@ -144,9 +144,9 @@ Public Class Form1
     End Sub
 
     Private Sub ButtonImport_Click(sender As Object, e As EventArgs) Handles ButtonImport.Click
-        ' An error in one file skips the failing statement and the loop goes on with the next
-        ' file.
-        On Error Resume Next
+        ' An error stops the import at the file in hand with a message; LabelLastImportIndex keeps
+        ' the last file imported.
+        On Error GoTo Fehler
         'Checks
         If Dateiliste.Items.Count < 1 Then Beep() : Exit Sub
         ' The user must confirm offline mode before anything is imported.
@@ -206,14 +206,15 @@ Public Class Form1
             Datei = Dateiliste.Items.Item(i)
             Process.Start(Datei)
             Threading.Thread.Sleep(100)
-            o = ol.ActiveInspector()
             ' Counter runs 0..50 and resets, so the long wait falls on the first file and then on
-            ' every 51st file. With 500 ms that is 5000 ms, otherwise 500 ms.
+            ' every 51st file. With 500 ms that is 5000 ms, otherwise 500 ms. The mail window is read
+            ' after the pause, once Outlook has opened it.
             If i = startdatei Or counter = 0 Then
                 Threading.Thread.Sleep(CInt(Me.TextBoxPausenzeit.Text) * 10)
             Else
                 Threading.Thread.Sleep(CInt(Me.TextBoxPausenzeit.Text))
             End If
+            o = ol.ActiveInspector()
 
             Dim mail As Microsoft.Office.Interop.Outlook.MailItem
             Dim mailcopy As Microsoft.Office.Interop.Outlook.MailItem
@@ -255,6 +256,8 @@ Public Class Form1
                 End If
             End If
         Next
+Fehler:
+        If Err.Number <> 0 Then MsgBox("Import abgebrochen: " & Err.Description)
 
         'Enable buttons
         Me.ButtonQuellverzeichnisWählen.Enabled = True
@@ -293,16 +296,16 @@ Public Class Form1
     End Sub
 
     Private Sub TextBoxPausenzeit_LostFocus(sender As Object, e As EventArgs) Handles TextBoxPausenzeit.LostFocus
-        ' The allowed range is 50-5000 ms; the import stays disabled until the value is in range.
-        ' The long wait is ten times this, up to 50 s.
-        If Me.TextBoxPausenzeit.Text < 50 Or Me.TextBoxPausenzeit.Text > 5000 Then
+        ' The allowed range is 50-5000 ms; the import stays disabled until the value is in range,
+        ' and while one runs. The long wait is ten times this, up to 50 s.
+        If Not IsNumeric(Me.TextBoxPausenzeit.Text) OrElse (Me.TextBoxPausenzeit.Text < 50 Or Me.TextBoxPausenzeit.Text > 5000) Then
             Me.TextBoxPausenzeit.BackColor = Color.Red
             Me.ButtonImport.Enabled = False
             MsgBox("Bitte eine Pausenzeit von 50 - 5000ms eintragen!")
             Me.TextBoxPausenzeit.Focus()
         Else
             Me.TextBoxPausenzeit.BackColor = Color.White
-            Me.ButtonImport.Enabled = True
+            Me.ButtonImport.Enabled = Not Me.ButtonAbbrechen.Visible
         End If
     End Sub
 
