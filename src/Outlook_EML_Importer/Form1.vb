@@ -1,7 +1,5 @@
-Imports System.Runtime.InteropServices
 Imports Scripting
 Imports System.IO
-Imports System.Security.Permissions
 Imports Outlook = Microsoft.Office.Interop.Outlook
 
 Namespace Outlook_EML_Importer
