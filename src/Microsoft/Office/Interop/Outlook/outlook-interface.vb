@@ -1,5 +1,4 @@
 Imports System.Runtime.InteropServices
-Imports System.Runtime.InteropServices.Marshal
 
 
 Namespace Microsoft.Office.Interop.Outlook
@@ -8,8 +7,8 @@ Namespace Microsoft.Office.Interop.Outlook
     ''' The GUID and DispId values must match Outlook's MAPIFolder interface for COM calls to reach
     ''' the right members.
     ''' </summary>
-    <ComImportAttribute()>
-    <GuidAttribute("00063006-0000-0000-C000-000000000046")>
+    <ComImport()>
+    <Guid("00063006-0000-0000-C000-000000000046")>
     Public Interface MAPIFolder
 
         <DispId(61470)>
